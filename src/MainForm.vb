@@ -18,6 +18,7 @@ Public Class MainForm
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim pong As PongForm
         pong = New PongForm()
+        pong.Show()
         Me.Hide()
     End Sub
 

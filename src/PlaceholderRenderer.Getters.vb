@@ -7,7 +7,7 @@ Partial Public Class PlaceholderRenderer
     ''' Replaces the placeholders in the template contained in this class.
     ''' </summary>
     ''' <returns>The rendered text.</returns>
-    Public Function Render() As String Implements IDescriptor.asa
+    Public Function Render() As String Implements IDescriptor.GetDescription
         Dim returnString As String
 
         If Me.characters Is Nothing OrElse Me.characters.Length = 0 Then
@@ -20,10 +20,12 @@ Partial Public Class PlaceholderRenderer
             ' Loop thru the template to find the placeholders
             ' Placeholders are defined inside brackets {}
             For Each m As Match In regex.Matches(New String(Me.characters))
-                Dim value As String = ResolvePlaceholder(m.Groups(0).Value)
+                sb.Append(Me.characters, lastIndex, m.Index - lastIndex)
+                Dim value As String = ResolvePlaceholder(m.Groups(1).Value)
                 sb.Append(value)
                 lastIndex = m.Index + m.Length
             Next
+            sb.Append(Me.characters, lastIndex, Me.characters.Length - lastIndex)
 
             returnString = sb.ToString()
         End If

@@ -9,7 +9,7 @@ Public Class PlayerForm
     Private Const APPCOMMAND_VOLUME_DOWN As UInteger = &H9
     Private Const APPCOMMAND_VOLUME_MUTE As UInteger = &H8
 
-    Private Declare Ansi Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As Integer) As Integer
+    Private Declare Ansi Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As Integer) As Integer
     <DllImport("user32.dll", CharSet:=CharSet.Auto, SetLastError:=True)> _
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInt32, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function

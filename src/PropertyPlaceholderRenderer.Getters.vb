@@ -7,7 +7,7 @@ Partial Public Class PropertyPlaceholderRenderer
     ''' Replaces the object and property placeholders in the template contained in this class.
     ''' </summary>
     ''' <returns>The rendered text.</returns>
-    Public Function Render() As String Implements IDescriptor.asa
+    Public Function Render() As String Implements IDescriptor.GetDescription
         Dim returnString As String
 
         If Me.characters Is Nothing OrElse Me.characters.Length = 0 Then
@@ -20,7 +20,8 @@ Partial Public Class PropertyPlaceholderRenderer
             ' Objects and their properties are defined inside Brackets {}
             ' Objects and their properties are seperated by periods .
             ' Ex.: {Object.Property}
-            For Each m As Match In Regex.Matches(New String(Me.characters), "")
+            For Each m As Match In Regex.Matches(New String(Me.characters), RegexPattern)
+                sb.Append(Me.characters, lastIndex, m.Index - lastIndex)
                 Dim objectName As String = m.Groups("object").Value
                 Dim propertyName As String = m.Groups("property").Value
                 Dim lookup As IResourceLookup = FindLookup(objectName)
@@ -31,6 +32,7 @@ Partial Public Class PropertyPlaceholderRenderer
 
                 lastIndex = m.Index + m.Length
             Next
+            sb.Append(Me.characters, lastIndex, Me.characters.Length - lastIndex)
 
             returnString = sb.ToString()
         End If

@@ -7,7 +7,11 @@ Public Class ReflectionResourceLookup
 
     Public Property SourceObject As Object
 
-    Public Function ReturnsEnumerableMember(name As String) As Boolean Implements IResourceLookup.art
+    Public Sub New()
+        Me.memberFlags = BindingFlags.Public Or BindingFlags.Instance
+    End Sub
+
+    Public Function ReturnsEnumerableMember(name As String) As Boolean Implements IResourceLookup.ReturnsEnumerableMember
         If SourceObject Is Nothing Then
             Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""))
         End If
@@ -22,7 +26,7 @@ Public Class ReflectionResourceLookup
         Return result
     End Function
 
-    Public Function GetValueText(name As String) As String Implements IResourceLookup.aru
+    Public Function GetValueText(name As String) As String Implements IResourceLookup.GetEntryValue
         If SourceObject Is Nothing Then
             Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""))
         End If
@@ -45,7 +49,7 @@ Public Class ReflectionResourceLookup
         Return result
     End Function
 
-    Public Function HasMember(name As String) As Boolean Implements IResourceLookup.arv
+    Public Function HasMember(name As String) As Boolean Implements IResourceLookup.HasEntry
         If SourceObject Is Nothing Then
             Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""))
         End If
@@ -54,7 +58,7 @@ Public Class ReflectionResourceLookup
         Return found
     End Function
 
-    Public Function GetEnumerable(name As String) As IEnumerable Implements IResourceLookup.arw
+    Public Function GetEnumerable(name As String) As IEnumerable Implements IResourceLookup.GetEnumerable
         If SourceObject Is Nothing Then
             Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""))
         End If
@@ -86,6 +90,9 @@ Public Class ReflectionResourceLookup
                     Return member
                 Case MemberTypes.Method
                     Dim method As MethodInfo = DirectCast(member, MethodInfo)
+                    If method.GetParameters().Length = 0 Then
+                        Return member
+                    End If
                 Case MemberTypes.Property
                     If DirectCast(member, PropertyInfo).CanRead Then
                         Return member
