@@ -117,7 +117,7 @@ Partial Public Module StringOps
     End Function
 
     Private Function Search_InitHashes(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
-        Dim bit As Integer = 1 << (patternLength - 1)
+        Dim bit As Integer = If(patternLength > 32, 0, 1 << (patternLength - 1))
         highBit = bit
         Dim hash1 As Integer = 0
         textHash = hash1

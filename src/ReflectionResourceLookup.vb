@@ -37,11 +37,11 @@ Public Class ReflectionResourceLookup
         Else
             Select Case member.MemberType
                 Case MemberTypes.Field
-                    result = DirectCast(member, FieldInfo).GetValue(SourceObject).ToString()
+                    result = Convert.ToString(DirectCast(member, FieldInfo).GetValue(SourceObject))
                 Case MemberTypes.Method
-                    result = DirectCast(member, MethodInfo).Invoke(SourceObject, Nothing).ToString()
+                    result = Convert.ToString(DirectCast(member, MethodInfo).Invoke(SourceObject, Nothing))
                 Case MemberTypes.Property
-                    result = DirectCast(member, PropertyInfo).GetValue(SourceObject, Nothing).ToString()
+                    result = Convert.ToString(DirectCast(member, PropertyInfo).GetValue(SourceObject, Nothing))
                 Case Else
                     result = String.Empty
             End Select

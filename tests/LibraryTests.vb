@@ -2,6 +2,7 @@ Public Class Sample
     Public Property Name As String = "Ada"
     Public Score As Integer = 3
     Public Items As String() = {"a", "b"}
+    Public Note As String
 
     Public Function Level() As Integer
         Return 7
@@ -39,6 +40,7 @@ Public Class LibraryTests
         Assert.False(target.HasEntry("Nope"))
         Assert.Equal("7", target.GetEntryValue("Level"))
         Assert.Equal("", target.GetEntryValue("Nope"))
+        Assert.Equal("", target.GetEntryValue("Note"))
         Assert.True(target.ReturnsEnumerableMember("Items"))
         Assert.False(target.ReturnsEnumerableMember("Score"))
         Assert.Equal({"a", "b"}, target.GetEnumerable("Items").Cast(Of String)())
@@ -70,6 +72,8 @@ Public Class LibraryTests
         Assert.Equal(-1, StringOps.Search("hello".ToCharArray(), "xyz".ToCharArray()))
         Assert.Equal(-1, StringOps.Search("hi".ToCharArray(), "high".ToCharArray()))
         Dim pattern As String = "abcdefghijklmnopqrstuvwxyz0123"
+        Assert.Equal(7, StringOps.Search(("zzzzzzz" & pattern & "zz").ToCharArray(), pattern.ToCharArray()))
+        pattern &= "456789ABCDEF"
         Assert.Equal(7, StringOps.Search(("zzzzzzz" & pattern & "zz").ToCharArray(), pattern.ToCharArray()))
         Assert.Throws(Of ArgumentNullException)(Function() StringOps.Search(Nothing, "a".ToCharArray()))
         Assert.Throws(Of ArgumentNullException)(Function() StringOps.Search("a".ToCharArray(), Nothing))
