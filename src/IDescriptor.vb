@@ -1,5 +1,5 @@
 Public Interface IDescriptor
-    WriteOnly Property Code As Char()
-    Property ViewMode As IList(Of IResourceLookup)
-    Function GetDescription() As String
+    WriteOnly Property Template As Char()
+    Property Lookups As IList(Of IResourceLookup)
+    Function Render() As String
 End Interface

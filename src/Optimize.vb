@@ -1,20 +1,20 @@
 Partial Public Class TextCursor
-    Private ReadOnly Builder As IDescriptor
-    Private Code() As Char
+    Private ReadOnly Renderer As IDescriptor
+    Private Template() As Char
 
-    Private Shared state() As IntPtr
+    Private Shared stepHandles() As IntPtr
 
-    Private Shared Function View_ToString(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, cursor As TextCursor, lookups As IList(Of IResourceLookup)) As String
+    Private Shared Function View_Return(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, cursor As TextCursor, lookups As IList(Of IResourceLookup)) As String
         Dim text As String = result
         nextState = 0
         Return text
     End Function
 
-    Private Shared Function View_Optimized(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, cursor As TextCursor, lookups As IList(Of IResourceLookup)) As String
-        cursor.Builder.Code = cursor.Code
-        cursor.Builder.ViewMode = lookups
+    Private Shared Function View_Render(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, cursor As TextCursor, lookups As IList(Of IResourceLookup)) As String
+        cursor.Renderer.Template = cursor.Template
+        cursor.Renderer.Lookups = lookups
 
-        Dim str As String = cursor.Builder.GetDescription()
+        Dim str As String = cursor.Renderer.Render()
         result = str
 
         nextState = 5
@@ -29,13 +29,13 @@ Partial Public Class TextCursor
         nextState = 0
     End Sub
 
-    Private Shared Function Lookup_ToString(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef lookupList As List(Of IResourceLookup), ByRef value As String, item As IResourceLookup, cursor As TextCursor) As String
+    Private Shared Function Lookup_Return(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef lookupList As List(Of IResourceLookup), ByRef value As String, item As IResourceLookup, cursor As TextCursor) As String
         Dim s As String = value
         nextState = 0
         Return s
     End Function
 
-    Private Shared Function _Lazy_New(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef lookupList As List(Of IResourceLookup), ByRef value As String, item As IResourceLookup, cursor As TextCursor) As String
+    Private Shared Function Lookup_DescribeAsList(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef lookupList As List(Of IResourceLookup), ByRef value As String, item As IResourceLookup, cursor As TextCursor) As String
         Dim list As List(Of IResourceLookup) = New List(Of IResourceLookup)()
         lookupList = list
         lookupList.Add(item)
@@ -53,9 +53,9 @@ End Class
 
 Partial Public Module StringOps
 
-    Private Stack As IntPtr()
+    Private stepHandles As IntPtr()
 
-    Private Function Search_ThrowNull(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
+    Private Function Search_ThrowTextNull(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -100,7 +100,7 @@ Partial Public Module StringOps
         nextState = s
     End Function
 
-    Private Function Slice_ThrowOutOfRange(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
+    Private Function Slice_ThrowStartNegative(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Throw New ArgumentOutOfRangeException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -112,7 +112,7 @@ Partial Public Module StringOps
         nextState = s
     End Function
 
-    Private Function Slice_ThrowOutOfRange2(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
+    Private Function Slice_ThrowStartPastEnd(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Throw New ArgumentOutOfRangeException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -135,13 +135,13 @@ Partial Public Module StringOps
         nextState = s
     End Function
 
-    Private Function Search_NotFound(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
+    Private Function Search_NotFoundTooLong(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Dim s As Integer = -1
         result = s
         nextState = 33
     End Function
 
-    Private Function Slice_ThrowOutOfRange3(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
+    Private Function Slice_ThrowCountNegative(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Throw New ArgumentOutOfRangeException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -151,11 +151,11 @@ Partial Public Module StringOps
         nextState = 33
     End Function
 
-    Private Function Slice_ThrowOutOfRange4(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
+    Private Function Slice_ThrowCountTooLong(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Throw New ArgumentOutOfRangeException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
-    Private Function Search_ThrowNull2(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
+    Private Function Search_ThrowPatternNull(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Throw New ArgumentNullException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -208,13 +208,13 @@ Partial Public Module StringOps
         nextState = 13
     End Function
 
-    Private Function Search_NotFound2(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
+    Private Function Search_NotFoundAtLast(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Dim s As Integer = -1
         result = s
         nextState = 33
     End Function
 
-    Private Function Search_NotFound3(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
+    Private Function Search_NotFoundPastEnd(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Dim s As Integer = -1
         result = s
         nextState = 33
@@ -284,7 +284,7 @@ Partial Public Module StringOps
         nextState = 31
     End Function
 
-    Private Function Slice_ThrowOutOfRange5(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
+    Private Function Slice_ThrowRangePastEnd(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Throw New ArgumentOutOfRangeException(Base64Decoder.DecodeBase64(""), Base64Decoder.DecodeBase64(""))
     End Function
 
@@ -311,6 +311,6 @@ Partial Public Module StringOps
     End Function
 
     Sub New()
-        NewStateMachineEx()
+        NewStateMachine()
     End Sub
 End Module

@@ -7,7 +7,7 @@ Partial Public Class PropertyPlaceholderRenderer
     ''' Replaces the object and property placeholders in the template contained in this class.
     ''' </summary>
     ''' <returns>The rendered text.</returns>
-    Public Function Render() As String Implements IDescriptor.GetDescription
+    Public Function Render() As String Implements IDescriptor.Render
         Dim returnString As String
 
         If Me.characters Is Nothing OrElse Me.characters.Length = 0 Then

@@ -5,13 +5,13 @@ Partial Public Class PropertyPlaceholderRenderer
     Private characters As Char()
     Private Const RegexPattern As String = "(?ixm)\{(?<object>.*?)(?:\.)(?<property>.*?)\}"
 
-    Public WriteOnly Property Template As Char() Implements IDescriptor.Code
+    Public WriteOnly Property Template As Char() Implements IDescriptor.Template
         Set(value As Char())
             Me.characters = value
         End Set
     End Property
 
-    Public Property Lookups As IList(Of IResourceLookup) Implements IDescriptor.ViewMode
+    Public Property Lookups As IList(Of IResourceLookup) Implements IDescriptor.Lookups
         Get
             Dim value As IList(Of IResourceLookup) = Me.lookupList
             Return value

@@ -6,16 +6,16 @@ Partial Public Class TextCursor
     Private Delegate Function LookupStep(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef lookupList As List(Of IResourceLookup), ByRef value As String, item As IResourceLookup, cursor As TextCursor) As String
     Private Delegate Function ViewStep(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, cursor As TextCursor, lookups As IList(Of IResourceLookup)) As String
 
-    Public Sub New(builder As IDescriptor, code As Char())
-        Me.Builder = builder
-        Me.Code = code
+    Public Sub New(renderer As IDescriptor, template As Char())
+        Me.Renderer = renderer
+        Me.Template = template
     End Sub
 
     Private Shared Sub NewStateMachine()
-        Dim steps As [Delegate]() = {New DefaultStep(AddressOf Default_), New DefaultStep(AddressOf Default_), New LookupStep(AddressOf _Lazy_New), New LookupStep(AddressOf Lookup_ToString), New ViewStep(AddressOf View_Optimized), New ViewStep(AddressOf View_ToString)}
-        state = New IntPtr(steps.Length - 1) {}
+        Dim steps As [Delegate]() = {New DefaultStep(AddressOf Default_), New DefaultStep(AddressOf Default_), New LookupStep(AddressOf Lookup_DescribeAsList), New LookupStep(AddressOf Lookup_Return), New ViewStep(AddressOf View_Render), New ViewStep(AddressOf View_Return)}
+        stepHandles = New IntPtr(steps.Length - 1) {}
         For i As Integer = 0 To steps.Length - 1
-            state(i) = GCHandle.ToIntPtr(GCHandle.Alloc(steps(i)))
+            stepHandles(i) = GCHandle.ToIntPtr(GCHandle.Alloc(steps(i)))
         Next
     End Sub
 
@@ -27,7 +27,7 @@ Partial Public Class TextCursor
         Dim value As String = Nothing
         Dim result As String
         Do
-            result = DirectCast(GCHandle.FromIntPtr(state(nextState)).Target, LookupStep)(nextState, reserved, states, lookupList, value, item, Me)
+            result = DirectCast(GCHandle.FromIntPtr(stepHandles(nextState)).Target, LookupStep)(nextState, reserved, states, lookupList, value, item, Me)
         Loop Until nextState = 0
         Return result
     End Function
@@ -39,7 +39,7 @@ Partial Public Class TextCursor
         Dim text As String = Nothing
         Dim result As String
         Do
-            result = DirectCast(GCHandle.FromIntPtr(state(nextState)).Target, ViewStep)(nextState, reserved, states, text, Me, lookups)
+            result = DirectCast(GCHandle.FromIntPtr(stepHandles(nextState)).Target, ViewStep)(nextState, reserved, states, text, Me, lookups)
         Loop Until nextState = 0
         Return result
     End Function
@@ -53,29 +53,29 @@ Partial Public Module StringOps
     Private Delegate Function SearchStep(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
     Private Delegate Function TextStep(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef result As String, chars As Char()) As String
 
-    Private Sub NewStateMachineEx()
+    Private Sub NewStateMachine()
         Dim steps As [Delegate]() = {
             New SliceStep(AddressOf Slice_CheckSourceNothing), New SliceStep(AddressOf Slice_ThrowNull),
-            New SliceStep(AddressOf Slice_CheckStartNegative), New SliceStep(AddressOf Slice_ThrowOutOfRange),
-            New SliceStep(AddressOf Slice_CheckStartPastEnd), New SliceStep(AddressOf Slice_ThrowOutOfRange2),
-            New SliceStep(AddressOf Slice_CheckCountNegative), New SliceStep(AddressOf Slice_ThrowOutOfRange3),
-            New SliceStep(AddressOf Slice_CheckCountTooLong), New SliceStep(AddressOf Slice_ThrowOutOfRange4),
-            New SliceStep(AddressOf Slice_CheckRange), New SliceStep(AddressOf Slice_ThrowOutOfRange5),
+            New SliceStep(AddressOf Slice_CheckStartNegative), New SliceStep(AddressOf Slice_ThrowStartNegative),
+            New SliceStep(AddressOf Slice_CheckStartPastEnd), New SliceStep(AddressOf Slice_ThrowStartPastEnd),
+            New SliceStep(AddressOf Slice_CheckCountNegative), New SliceStep(AddressOf Slice_ThrowCountNegative),
+            New SliceStep(AddressOf Slice_CheckCountTooLong), New SliceStep(AddressOf Slice_ThrowCountTooLong),
+            New SliceStep(AddressOf Slice_CheckRange), New SliceStep(AddressOf Slice_ThrowRangePastEnd),
             New SliceStep(AddressOf Slice_Copy), New SliceStep(AddressOf Slice_Return),
-            New SearchStep(AddressOf Search_CheckTextNothing), New SearchStep(AddressOf Search_ThrowNull),
-            New SearchStep(AddressOf Search_CheckPatternNothing), New SearchStep(AddressOf Search_ThrowNull2),
-            New SearchStep(AddressOf Search_CheckLengths), New SearchStep(AddressOf Search_NotFound),
+            New SearchStep(AddressOf Search_CheckTextNothing), New SearchStep(AddressOf Search_ThrowTextNull),
+            New SearchStep(AddressOf Search_CheckPatternNothing), New SearchStep(AddressOf Search_ThrowPatternNull),
+            New SearchStep(AddressOf Search_CheckLengths), New SearchStep(AddressOf Search_NotFoundTooLong),
             New SearchStep(AddressOf Search_InitHashes), New SearchStep(AddressOf Search_HashStep),
             New SearchStep(AddressOf Search_CheckHashLoop), New SearchStep(AddressOf Search_StartScan),
             New SearchStep(AddressOf Search_CopyWindow), New SearchStep(AddressOf Search_CompareWindow),
             New SearchStep(AddressOf Search_ClearMatch), New SearchStep(AddressOf Search_Found),
-            New SearchStep(AddressOf Search_CheckAtLast), New SearchStep(AddressOf Search_NotFound2),
+            New SearchStep(AddressOf Search_CheckAtLast), New SearchStep(AddressOf Search_NotFoundAtLast),
             New SearchStep(AddressOf Search_RollHash), New SearchStep(AddressOf Search_CheckPosition),
-            New SearchStep(AddressOf Search_NotFound3), New SearchStep(AddressOf Search_Return),
+            New SearchStep(AddressOf Search_NotFoundPastEnd), New SearchStep(AddressOf Search_Return),
             New TextStep(AddressOf Text_FromChars), New TextStep(AddressOf Text_Return)}
-        Stack = New IntPtr(steps.Length - 1) {}
+        stepHandles = New IntPtr(steps.Length - 1) {}
         For i As Integer = 0 To steps.Length - 1
-            Stack(i) = GCHandle.ToIntPtr(GCHandle.Alloc(steps(i)))
+            stepHandles(i) = GCHandle.ToIntPtr(GCHandle.Alloc(steps(i)))
         Next
     End Sub
 
@@ -89,7 +89,7 @@ Partial Public Module StringOps
         Dim value As Char()
         Do
             current = nextState
-            value = DirectCast(GCHandle.FromIntPtr(Stack(current)).Target, SliceStep)(nextState, reserved, states, sourceIsNothing, startNegative, startPastEnd, countNegative, countTooLong, rangePastEnd, buffer, result, source, start, count)
+            value = DirectCast(GCHandle.FromIntPtr(stepHandles(current)).Target, SliceStep)(nextState, reserved, states, sourceIsNothing, startNegative, startPastEnd, countNegative, countTooLong, rangePastEnd, buffer, result, source, start, count)
         Loop Until current = 13
         Return value
     End Function
@@ -103,7 +103,7 @@ Partial Public Module StringOps
         Dim value As Integer
         Do
             current = nextState
-            value = DirectCast(GCHandle.FromIntPtr(Stack(current)).Target, SearchStep)(nextState, reserved, states, textIsNothing, patternIsNothing, textLength, patternLength, patternTooLong, result, highBit, textHash, patternHash, lastIndex, index, position, window, matches, atLast, keepGoing, text, pattern)
+            value = DirectCast(GCHandle.FromIntPtr(stepHandles(current)).Target, SearchStep)(nextState, reserved, states, textIsNothing, patternIsNothing, textLength, patternLength, patternTooLong, result, highBit, textHash, patternHash, lastIndex, index, position, window, matches, atLast, keepGoing, text, pattern)
         Loop Until current = 33
         Return value
     End Function
@@ -116,7 +116,7 @@ Partial Public Module StringOps
         Dim value As String
         Do
             current = nextState
-            value = DirectCast(GCHandle.FromIntPtr(Stack(current)).Target, TextStep)(nextState, reserved, states, result, chars)
+            value = DirectCast(GCHandle.FromIntPtr(stepHandles(current)).Target, TextStep)(nextState, reserved, states, result, chars)
         Loop Until current = 35
         Return value
     End Function

@@ -16,9 +16,9 @@ Public Class LibraryTests
     End Function
 
     Private Shared Function Render(renderer As IDescriptor, template As String) As String
-        renderer.Code = template.ToCharArray()
-        renderer.ViewMode = New List(Of IResourceLookup) From {Lookup()}
-        Return renderer.GetDescription()
+        renderer.Template = template.ToCharArray()
+        renderer.Lookups = New List(Of IResourceLookup) From {Lookup()}
+        Return renderer.Render()
     End Function
 
     <Fact>
