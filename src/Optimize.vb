@@ -64,40 +64,35 @@ Partial Public Module StringOps
         window = copy
         Array.Copy(text, position, window, 0, patternLength)
 
-        Dim s As Integer = CInt(textHash <> patternHash) * -1 * 1 + 25
-        nextState = s
+        nextState = If(textHash <> patternHash, 26, 25)
     End Function
 
     Private Function Slice_CheckCountNegative(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Dim check As Boolean = count < 0
         countNegative = check
 
-        Dim s As Integer = If(Not countNegative, 1, 0) * 1 + 7
-        nextState = s
+        nextState = If(countNegative, 7, 8)
     End Function
 
     Private Function Slice_CheckStartPastEnd(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Dim check As Boolean = start >= source.Length
         startPastEnd = check
 
-        Dim s As Integer = If(Not startPastEnd, 1, 0) * 1 + 5
-        nextState = s
+        nextState = If(startPastEnd, 5, 6)
     End Function
 
     Private Function Search_ClearMatch(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Dim check As Boolean = False
         matches = check
 
-        Dim s As Integer = If(Not matches, 1, 0) * 1 + 27
-        nextState = s
+        nextState = If(matches, 27, 28)
     End Function
 
     Private Function Search_CheckPosition(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
         Dim check As Boolean = position <= textLength - patternLength
         keepGoing = check
 
-        Dim s As Integer = CInt(keepGoing) * -1 * -8 + 32
-        nextState = s
+        nextState = If(keepGoing, 24, 32)
     End Function
 
     Private Function Slice_ThrowStartNegative(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
@@ -108,8 +103,7 @@ Partial Public Module StringOps
         Dim check As Boolean = start < 0
         startNegative = check
 
-        Dim s As Integer = If(Not startNegative, 1, 0) * 1 + 3
-        nextState = s
+        nextState = If(startNegative, 3, 4)
     End Function
 
     Private Function Slice_ThrowStartPastEnd(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
@@ -131,8 +125,7 @@ Partial Public Module StringOps
     End Function
 
     Private Function Search_CheckHashLoop(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
-        Dim s As Integer = CInt(index <= lastIndex) * -1 * -2 + 23
-        nextState = s
+        nextState = If(index <= lastIndex, 21, 23)
     End Function
 
     Private Function Search_NotFoundTooLong(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
@@ -163,8 +156,7 @@ Partial Public Module StringOps
         Dim check As Boolean = pattern Is Nothing
         patternIsNothing = check
 
-        Dim s As Integer = If(Not patternIsNothing, 1, 0) * 1 + 17
-        nextState = s
+        nextState = If(patternIsNothing, 17, 18)
     End Function
 
     Private Function Search_HashStep(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
@@ -175,8 +167,7 @@ Partial Public Module StringOps
         Dim following As Integer = index + 1
         index = following
 
-        Dim s As Integer = CInt(index <= lastIndex) * -1 * -2 + 23
-        nextState = s
+        nextState = If(index <= lastIndex, 21, 23)
     End Function
 
     Private Function Search_RollHash(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
@@ -187,16 +178,14 @@ Partial Public Module StringOps
         Dim check As Boolean = position <= textLength - patternLength
         keepGoing = check
 
-        Dim s As Integer = CInt(keepGoing) * -1 * -8 + 32
-        nextState = s
+        nextState = If(keepGoing, 24, 32)
     End Function
 
     Private Function Slice_CheckCountTooLong(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Dim check As Boolean = count > source.Length
         countTooLong = check
 
-        Dim s As Integer = If(Not countTooLong, 1, 0) * 1 + 9
-        nextState = s
+        nextState = If(countTooLong, 9, 10)
     End Function
 
     Private Function Slice_Copy(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
@@ -234,16 +223,14 @@ Partial Public Module StringOps
         Dim same As Boolean = (New String(window) = New String(pattern))
         matches = same
 
-        Dim s As Integer = If(Not matches, 1, 0) * 1 + 27
-        nextState = s
+        nextState = If(matches, 27, 28)
     End Function
 
     Private Function Slice_CheckSourceNothing(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Dim check As Boolean = source Is Nothing
         sourceIsNothing = check
 
-        Dim s As Integer = If(Not sourceIsNothing, 1, 0) * 1 + 1
-        nextState = s
+        nextState = If(sourceIsNothing, 1, 2)
     End Function
 
     Private Function Slice_Return(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
@@ -256,8 +243,7 @@ Partial Public Module StringOps
         Dim check As Boolean = text Is Nothing
         textIsNothing = check
 
-        Dim s As Integer = If(Not textIsNothing, 1, 0) * 1 + 15
-        nextState = s
+        nextState = If(textIsNothing, 15, 16)
     End Function
 
     Private Function Search_CheckLengths(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
@@ -268,8 +254,7 @@ Partial Public Module StringOps
         Dim check As Boolean = patternLength > textLength
         patternTooLong = check
 
-        Dim s As Integer = If(Not patternTooLong, 1, 0) * 1 + 19
-        nextState = s
+        nextState = If(patternTooLong, 19, 20)
     End Function
 
     Private Function Search_Return(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef textIsNothing As Boolean, ByRef patternIsNothing As Boolean, ByRef textLength As Integer, ByRef patternLength As Integer, ByRef patternTooLong As Boolean, ByRef result As Integer, ByRef highBit As Integer, ByRef textHash As Integer, ByRef patternHash As Integer, ByRef lastIndex As Integer, ByRef index As Integer, ByRef position As Integer, ByRef window As Char(), ByRef matches As Boolean, ByRef atLast As Boolean, ByRef keepGoing As Boolean, text As Char(), pattern As Char()) As Integer
@@ -298,16 +283,14 @@ Partial Public Module StringOps
         Dim check As Boolean = position = textLength - patternLength
         atLast = check
 
-        Dim s As Integer = If(Not atLast, 1, 0) * 1 + 29
-        nextState = s
+        nextState = If(atLast, 29, 30)
     End Function
 
     Private Function Slice_CheckRange(ByRef nextState As Integer, ByRef reserved As Integer, ByRef states As Integer(), ByRef sourceIsNothing As Boolean, ByRef startNegative As Boolean, ByRef startPastEnd As Boolean, ByRef countNegative As Boolean, ByRef countTooLong As Boolean, ByRef rangePastEnd As Boolean, ByRef buffer As Char(), ByRef result As Char(), source As Char(), start As Integer, count As Integer) As Char()
         Dim check As Boolean = start + count > source.Length
         rangePastEnd = check
 
-        Dim s As Integer = If(Not rangePastEnd, 1, 0) * 1 + 11
-        nextState = s
+        nextState = If(rangePastEnd, 11, 12)
     End Function
 
     Sub New()
