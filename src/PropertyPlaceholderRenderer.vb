@@ -13,8 +13,7 @@ Partial Public Class PropertyPlaceholderRenderer
 
     Public Property Lookups As IList(Of IResourceLookup) Implements IDescriptor.Lookups
         Get
-            Dim value As IList(Of IResourceLookup) = Me.lookupList
-            Return value
+            Return Me.lookupList
         End Get
         Set(value As IList(Of IResourceLookup))
             Me.lookupList = value
